@@ -1,0 +1,336 @@
+namespace HNPSSDK_XLib
+{
+    using System.Runtime.CompilerServices;
+    using System.Runtime.InteropServices;
+
+    /// <summary>
+    /// Pack = 4 keeps the count and the instruction array on the 4-byte alignment the native side
+    /// expects. Changing the packing shifts every field offset.
+    /// </summary>
+    [StructLayout(LayoutKind.Sequential, Pack = 4)]
+    public struct HNBPF_PROGRAMM
+    {
+        /// <summary>
+        /// Number of entries the program holds. Keep it equal to the instructions actually supplied
+        /// to native code.
+        /// </summary>
+        public int CommandCount;
+        /// <summary>
+        /// SizeConst=1 marshals only the first instruction inline. A program with more steps than
+        /// that needs its instructions laid out in unmanaged memory by hand, with CommandCount set
+        /// to the real number.
+        /// </summary>
+        [MarshalAs(UnmanagedType.ByValArray, SizeConst=1, ArraySubType = (UnmanagedType)80)]
+        public HNBPF_INSTRUCTION[] Instructions;
+    }
+
+    /// <summary>
+    /// Eight bytes under Pack = 4: a 2-byte code, two 1-byte jump offsets, then the 4-byte operand
+    /// at offset 4. Reordering fields breaks the native layout.
+    /// </summary>
+    [StructLayout(LayoutKind.Sequential, Pack = 4)]
+    public struct HNBPF_INSTRUCTION
+    {
+        public short Code;
+        /// <summary>
+        /// Jump offsets are bytes, so a branch can skip at most 255 instructions.
+        /// </summary>
+        public byte jt;
+        public byte jf;
+        public int k;
+    }
+
+    [ComImport, Guid("CE5DF27A-2119-4F8A-8E32-8E000A6EC011"), ClassInterface((short) 0), TypeLibType((short) 2), ComSourceInterfaces(typeof(_IHNAdapterEvents))]
+    public class HNAdapterClass : IHNAdapter, HNAdapter, _IHNAdapterEvents_Event
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(1)]
+        public virtual extern int IsValid();
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(2)]
+        public virtual extern int OpenAdapter();
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(3)]
+        public virtual extern int CloseAdapter();
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(4)]
+        public virtual extern int IsOpened();
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(13)]
+        public virtual extern int Get_RecvCount(out int pHiValue);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(14)]
+        public virtual extern int Get_AcceptCount(out int pHiValue);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(15)]
+        public virtual extern int Get_RejectCount(out int pHiValue);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(0x10)]
+        public virtual extern int Get_ProcessCount(out int pHiValue);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(0x11)]
+        public virtual extern int Get_TranWithoutErr(out int pHiValue);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(0x12)]
+        public virtual extern int Get_RecvWithoutErr(out int pHiValue);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(0x13)]
+        public virtual extern int Get_TranWithErr(out int pHiValue);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(20)]
+        public virtual extern int Get_RecvWithErr(out int pHiValue);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(0x15)]
+        public virtual extern int Get_Missed(out int pHiValue);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(0x16)]
+        public virtual extern int SyncSend([In] int pPacket, [In] int PacketSize);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(0x17)]
+        public virtual extern int AsyncSend([In] int pPacket, [In] int PacketSize, [In] int Count, [In] int Key);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(0x18)]
+        public virtual extern int UpdateUserStatistics();
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(0x19)]
+        public virtual extern int UpdateAdapterStatistics();
+        /// <summary>
+        /// StatisticsType takes HNStatisticsType values passed as int.
+        /// </summary>
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(0x1a)]
+        public virtual extern int Get_AsyncStatistics([In] int StatisticsType);
+    }
+
+    [ClassInterface((short) 0), TypeLibType((short) 2), Guid("CF1F96C7-9C69-4541-A119-EC069860DB8B"), ComImport]
+    public class HNAdapterConfigClass : IHNAdapterConfig, HNAdapterConfig
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(1)]
+        public virtual extern int IsValid();
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(9)]
+        public virtual extern int Get_MACAddress([In] int pMACAddr, [In] int BuffSize);
+        /// <summary>
+        /// Index selects one of the adapter's addresses. The string comes back as a BSTR that the
+        /// marshaller converts and frees.
+        /// </summary>
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [return: MarshalAs(UnmanagedType.BStr)]
+        [DispId(14)]
+        public virtual extern string Get_Ip([In] int Index);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [return: MarshalAs(UnmanagedType.BStr)]
+        [DispId(15)]
+        public virtual extern string Get_SubnetMask([In] int Index);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(0x11)]
+        [return: MarshalAs(UnmanagedType.BStr)]
+        public virtual extern string Get_IpDhcp([In] int Index);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(0x13)]
+        [return: MarshalAs(UnmanagedType.BStr)]
+        public virtual extern string Get_IpGateway([In] int Index);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(0x15)]
+        [return: MarshalAs(UnmanagedType.BStr)]
+        public virtual extern string Get_IpDns([In] int Index);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(0x16)]
+        public virtual extern int Update([In] int ChangeType);
+    }
+
+    [ComImport, TypeLibType((short) 2), ClassInterface((short) 0), Guid("CD270D59-762C-440C-8E5D-1E50D7F6E60C"), ComSourceInterfaces(typeof(_IHNPSManagerEvents))]
+    public class HNPSManagerClass : IHNPSManager, HNPSManager, _IHNPSManagerEvents_Event
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(-552)]
+        public virtual extern void AboutBox();
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(1)]
+        public virtual extern int IsValid();
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(5)]
+        public virtual extern int Initialize();
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(7)]
+        public virtual extern int Get_FirstAdapterCfg();
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(8)]
+        public virtual extern int Get_NextAdapterCfg([In] int phCfgPrev);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(9)]
+        public virtual extern int RefreshAdapterList();
+    }
+
+    [ClassInterface((short) 0), Guid("4DF7BD54-C289-459E-9CB6-D1B6F05F4ACF"), TypeLibType((short) 2), ComImport]
+    public class HNPacketClass : IHNPacket, HNPacket
+    {
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(1)]
+        public virtual extern int IsValid();
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(2)]
+        public virtual extern short InetCheckSum([In] int pData, [In] int Length);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(3)]
+        public virtual extern short TransportCheckSum([In] int pPacket, [In] int PacketLen, [In] int Proto, [In] int SrcIP, [In] int DstIP);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(4)]
+        public virtual extern int IPGenerate([In] int pIPPacket, [In] int PacketLen, [In] int Proto, [In] int SrcIP, [In] int DstIP);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(5)]
+        public virtual extern int UDPGenerate([In] int pUDPPacket, [In] int PacketLen, [In] short SrcPort, [In] short DstPort);
+        [MethodImpl(MethodImplOptions.InternalCall)]
+        [DispId(6)]
+        public virtual extern int TCPGenerate([In] int pTCPPacket, [In] short SrcPort, [In] short DstPort, [In] int Seq, [In] int Ack, [In] short Win);
+    }
+
+    public enum HNAdapterConfigChange
+    {
+        /// <summary>
+        /// acCreate sets all twelve low bits, so it overlaps every other change flag. Test for it
+        /// by equality, not with a bit mask.
+        /// </summary>
+        acCreate = 0xfff,
+        /// <summary>
+        /// Zero means acDelete, so a value with no bits set cannot be told apart from a delete.
+        /// </summary>
+        acDelete = 0,
+        acDhcpState = 0x20,
+        acIpChange = 1,
+        acIpDhcpChange = 2,
+        acIpDnsChange = 8,
+        acIpGatewayChange = 4,
+        acZeroBroadcastState = 0x10
+    }
+
+    public enum HNMacFilter
+    {
+        /// <summary>
+        /// Filter values are distinct bits and can be combined.
+        /// </summary>
+        mfAll = 8,
+        mfBroadcast = 1,
+        mfOwnerAll = 4,
+        mfOwnerRecv = 2
+    }
+
+    public enum HNNetAdapterStateChange
+    {
+        scConnect = 0,
+        scDisconnect = 1,
+        scInterfaceDown = 2
+    }
+
+    public enum HNNetAdapterType
+    {
+        atEthernet = 0,
+        atFDDI = 2,
+        atTokenRing = 1,
+        /// <summary>
+        /// Negative, so it is never a valid array index.
+        /// </summary>
+        atUnknown = -1,
+        atWAN = 3
+    }
+
+    /// <summary>
+    /// Values 0 to 4 are adapter-driver counters and 5 to 8 are packet-filter counters.
+    /// </summary>
+    public enum HNStatisticsType
+    {
+        stBpfAccept = 6,
+        stBpfProcess = 8,
+        stBpfReceive = 5,
+        stBpfReject = 7,
+        stNdisMissed = 4,
+        stNdisRecvWithErr = 3,
+        stNdisRecvWithoutErr = 1,
+        stNdisTranWithErr = 2,
+        stNdisTranWithoutErr = 0
+    }
+
+    [ClassInterface(ClassInterfaceType.None)]
+    public sealed class _IHNAdapterEvents_SinkHelper : _IHNAdapterEvents
+    {
+        public _IHNAdapterEvents_OnPacketRecvEventHandler m_OnPacketRecvDelegate;
+        public _IHNAdapterEvents_OnStatisticsEventHandler m_OnStatisticsDelegate;
+        public _IHNAdapterEvents_OnAsyncSendEventHandler m_OnAsyncSendDelegate;
+        public _IHNAdapterEvents_OnStateChangeEventHandler m_OnStateChangeDelegate;
+        /// <summary>
+        /// Connection-point cookie. Zero means the sink is not connected.
+        /// </summary>
+        public int m_dwCookie;
+
+        /// <summary>
+        /// Each sink method forwards its event only when a handler is set. With no subscriber, the
+        /// event is dropped silently.
+        /// </summary>
+        public void OnPacketRecv(int a, int b, int c, int d, int e, int f)
+        {
+            if (this.m_OnPacketRecvDelegate != null)
+            {
+                this.m_OnPacketRecvDelegate(a, b, c, d, e, f);
+            }
+        }
+
+        public void OnStatistics(int a, int b, int c)
+        {
+            if (this.m_OnStatisticsDelegate != null)
+            {
+                this.m_OnStatisticsDelegate(a, b, c);
+            }
+        }
+
+        public void OnAsyncSend(int a, int b)
+        {
+            if (this.m_OnAsyncSendDelegate != null)
+            {
+                this.m_OnAsyncSendDelegate(a, b);
+            }
+        }
+
+        public void OnStateChange(int a)
+        {
+            if (this.m_OnStateChangeDelegate != null)
+            {
+                this.m_OnStateChangeDelegate(a);
+            }
+        }
+
+        /// <summary>
+        /// Internal, so only the event-wiring code in this assembly creates sinks. They start with
+        /// no cookie and no handlers.
+        /// </summary>
+        internal _IHNAdapterEvents_SinkHelper()
+        {
+            this.m_dwCookie = 0;
+            this.m_OnPacketRecvDelegate = null;
+            this.m_OnStatisticsDelegate = null;
+            this.m_OnAsyncSendDelegate = null;
+            this.m_OnStateChangeDelegate = null;
+        }
+    }
+
+    [ClassInterface(ClassInterfaceType.None)]
+    public sealed class _IHNPSManagerEvents_SinkHelper : _IHNPSManagerEvents
+    {
+        public _IHNPSManagerEvents_OnConfigChangeEventHandler m_OnConfigChangeDelegate;
+        public int m_dwCookie;
+
+        public void OnConfigChange(int a, int b)
+        {
+            if (this.m_OnConfigChangeDelegate != null)
+            {
+                this.m_OnConfigChangeDelegate(a, b);
+            }
+        }
+
+        internal _IHNPSManagerEvents_SinkHelper()
+        {
+            this.m_dwCookie = 0;
+            this.m_OnConfigChangeDelegate = null;
+        }
+    }
+}
