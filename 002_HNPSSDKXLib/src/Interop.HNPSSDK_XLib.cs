@@ -55,6 +55,22 @@ namespace HNPSSDK_XLib
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(4)]
         public virtual extern int IsOpened();
+        [DispId(5)]
+        public virtual extern int ConfigHandle { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(6)]
+        public virtual extern int ThreadCount { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(7)]
+        public virtual extern int MaxThreadCount { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(8)]
+        public virtual extern int UserFilter { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(9)]
+        public virtual extern int UserFilterActive { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(10)]
+        public virtual extern int MacFilter { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(11)]
+        public virtual extern int LinkSpeed { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(12)]
+        public virtual extern int ConnectStatus { [MethodImpl(MethodImplOptions.InternalCall)] get; }
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(13)]
         public virtual extern int Get_RecvCount(out int pHiValue);
@@ -100,6 +116,10 @@ namespace HNPSSDK_XLib
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(0x1a)]
         public virtual extern int Get_AsyncStatistics([In] int StatisticsType);
+        public virtual extern event _IHNAdapterEvents_OnStateChangeEventHandler OnStateChange;
+        public virtual extern event _IHNAdapterEvents_OnAsyncSendEventHandler OnAsyncSend;
+        public virtual extern event _IHNAdapterEvents_OnStatisticsEventHandler OnStatistics;
+        public virtual extern event _IHNAdapterEvents_OnPacketRecvEventHandler OnPacketRecv;
     }
 
     [ClassInterface((short) 0), TypeLibType((short) 2), Guid("CF1F96C7-9C69-4541-A119-EC069860DB8B"), ComImport]
@@ -108,9 +128,31 @@ namespace HNPSSDK_XLib
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(1)]
         public virtual extern int IsValid();
+        [DispId(2)]
+        public virtual extern int CtlHandle { [MethodImpl(MethodImplOptions.InternalCall)] get; [MethodImpl(MethodImplOptions.InternalCall)] set; }
+        [DispId(3)]
+        public virtual extern string AdapterName { [return: MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(4)]
+        public virtual extern string AdapterDescription { [return: MarshalAs(UnmanagedType.BStr)] [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(5)]
+        public virtual extern int AdapterType { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(6)]
+        public virtual extern int AccessibleState { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(7)]
+        public virtual extern int ZeroBroadcastState { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(8)]
+        public virtual extern int DhcpState { [MethodImpl(MethodImplOptions.InternalCall)] get; }
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(9)]
         public virtual extern int Get_MACAddress([In] int pMACAddr, [In] int BuffSize);
+        [DispId(10)]
+        public virtual extern int MaxPacketSize { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(11)]
+        public virtual extern int MACHeaderSize { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(12)]
+        public virtual extern int MACAddrSize { [MethodImpl(MethodImplOptions.InternalCall)] get; }
+        [DispId(13)]
+        public virtual extern int IpCount { [MethodImpl(MethodImplOptions.InternalCall)] get; }
         /// <summary>
         /// Index selects one of the adapter's addresses. The string comes back as a BSTR that the
         /// marshaller converts and frees.
@@ -123,14 +165,20 @@ namespace HNPSSDK_XLib
         [return: MarshalAs(UnmanagedType.BStr)]
         [DispId(15)]
         public virtual extern string Get_SubnetMask([In] int Index);
+        [DispId(16)]
+        public virtual extern int IpDhcpCount { [MethodImpl(MethodImplOptions.InternalCall)] get; }
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(0x11)]
         [return: MarshalAs(UnmanagedType.BStr)]
         public virtual extern string Get_IpDhcp([In] int Index);
+        [DispId(18)]
+        public virtual extern int IpGatewayCount { [MethodImpl(MethodImplOptions.InternalCall)] get; }
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(0x13)]
         [return: MarshalAs(UnmanagedType.BStr)]
         public virtual extern string Get_IpGateway([In] int Index);
+        [DispId(20)]
+        public virtual extern int IpDnsCount { [MethodImpl(MethodImplOptions.InternalCall)] get; }
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(0x15)]
         [return: MarshalAs(UnmanagedType.BStr)]
@@ -161,6 +209,7 @@ namespace HNPSSDK_XLib
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(9)]
         public virtual extern int RefreshAdapterList();
+        public virtual extern event _IHNPSManagerEvents_OnConfigChangeEventHandler OnConfigChange;
     }
 
     [ClassInterface((short) 0), Guid("4DF7BD54-C289-459E-9CB6-D1B6F05F4ACF"), TypeLibType((short) 2), ComImport]

@@ -23,6 +23,9 @@ namespace HNPSSDK_XLib {
         [System.Runtime.InteropServices.DispId(1)]
         public virtual extern int IsValid();
         
+        [System.Runtime.InteropServices.DispId(2)]
+        public virtual extern int CtlHandle { [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)] get; }
+        
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [System.Runtime.InteropServices.DispId(4)]
         public virtual extern int Clear();
@@ -482,6 +485,64 @@ namespace HNPSSDK_XLib {
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         int IsOpened();
         
+        [System.Runtime.InteropServices.DispIdAttribute(5)]
+        int ConfigHandle {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            set;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(6)]
+        int ThreadCount {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            set;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(7)]
+        int MaxThreadCount {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(8)]
+        int UserFilter {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            set;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(9)]
+        int UserFilterActive {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            set;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(10)]
+        int MacFilter {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            set;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(11)]
+        int LinkSpeed {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(12)]
+        int ConnectStatus {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
+        
         /// <summary>
         /// Each 64-bit counter comes back in two halves. The return value holds the low 32 bits and
         /// pHiValue holds the high 32 bits. Combine them as ((long)hi &lt;&lt; 32) | (uint)low.
@@ -569,6 +630,52 @@ namespace HNPSSDK_XLib {
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         int IsValid();
         
+        [System.Runtime.InteropServices.DispIdAttribute(2)]
+        int CtlHandle {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            set;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(3)]
+        string AdapterName {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)]
+            get;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(4)]
+        string AdapterDescription {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)]
+            get;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(5)]
+        int AdapterType {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(6)]
+        int AccessibleState {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(7)]
+        int ZeroBroadcastState {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(8)]
+        int DhcpState {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
+        
         /// <summary>
         /// The MAC address is copied into the caller's buffer at the 32-bit address pMACAddr.
         /// BuffSize bounds the write. An Ethernet address needs 6 bytes.
@@ -576,6 +683,30 @@ namespace HNPSSDK_XLib {
         [System.Runtime.InteropServices.DispIdAttribute(9)]
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         int Get_MACAddress([System.Runtime.InteropServices.InAttribute()] int pMACAddr, [System.Runtime.InteropServices.InAttribute()] int BuffSize);
+        
+        [System.Runtime.InteropServices.DispIdAttribute(10)]
+        int MaxPacketSize {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(11)]
+        int MACHeaderSize {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(12)]
+        int MACAddrSize {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
+        
+        [System.Runtime.InteropServices.DispIdAttribute(13)]
+        int IpCount {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
         
         /// <summary>
         /// These getters are indexed because an adapter can hold several addresses. Each BSTR is
@@ -591,15 +722,33 @@ namespace HNPSSDK_XLib {
         [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)]
         string Get_SubnetMask([System.Runtime.InteropServices.InAttribute()] int Index);
         
+        [System.Runtime.InteropServices.DispIdAttribute(16)]
+        int IpDhcpCount {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
+        
         [System.Runtime.InteropServices.DispIdAttribute(17)]
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)]
         string Get_IpDhcp([System.Runtime.InteropServices.InAttribute()] int Index);
         
+        [System.Runtime.InteropServices.DispIdAttribute(18)]
+        int IpGatewayCount {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
+        
         [System.Runtime.InteropServices.DispIdAttribute(19)]
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [return: System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.BStr)]
         string Get_IpGateway([System.Runtime.InteropServices.InAttribute()] int Index);
+        
+        [System.Runtime.InteropServices.DispIdAttribute(20)]
+        int IpDnsCount {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
         
         [System.Runtime.InteropServices.DispIdAttribute(21)]
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
@@ -710,6 +859,12 @@ namespace HNPSSDK_XLib {
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         int IsValid();
         
+        [System.Runtime.InteropServices.DispIdAttribute(2)]
+        int CtlHandle {
+            [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
+            get;
+        }
+        
         [System.Runtime.InteropServices.DispIdAttribute(4)]
         [System.Runtime.CompilerServices.MethodImplAttribute(System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         int Clear();
@@ -787,19 +942,15 @@ namespace HNPSSDK_XLib {
     /// The delegates mirror the event methods parameter for parameter. Changing a signature on one
     /// side without the other breaks event binding.
     /// </summary>
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _IHNAdapterEvents_OnAsyncSendEventHandler([System.Runtime.InteropServices.InAttribute()] int Key, [System.Runtime.InteropServices.InAttribute()] int Count);
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _IHNAdapterEvents_OnPacketRecvEventHandler([System.Runtime.InteropServices.InAttribute()] int pPacket, [System.Runtime.InteropServices.InAttribute()] int PacketSize, [System.Runtime.InteropServices.InAttribute()] int LowNumberID, [System.Runtime.InteropServices.InAttribute()] int HiNumberID, [System.Runtime.InteropServices.InAttribute()] int LowTimeStamp, [System.Runtime.InteropServices.InAttribute()] int HiTimeStamp);
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _IHNAdapterEvents_OnStateChangeEventHandler([System.Runtime.InteropServices.InAttribute()] int State);
     
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _IHNAdapterEvents_OnStatisticsEventHandler([System.Runtime.InteropServices.InAttribute()] int StatisticsType, [System.Runtime.InteropServices.InAttribute()] int LowValue, [System.Runtime.InteropServices.InAttribute()] int HiValue);
     
@@ -818,8 +969,64 @@ namespace HNPSSDK_XLib {
         void OnConfigChange(int hConfig, int ChangeType);
     }
 
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FHidden)]
     [System.Runtime.InteropServices.ComVisibleAttribute(false)]
     public delegate void _IHNPSManagerEvents_OnConfigChangeEventHandler(int hConfig, int ChangeType);
+    /// <summary>
+    /// The coclass interfaces: each carries its class's default interface and, where the class
+    /// raises events, its event interface, under the default interface's Guid.
+    /// </summary>
+    [System.Runtime.InteropServices.ComImportAttribute()]
+    [System.Runtime.InteropServices.GuidAttribute("9009E70D-01E7-4EDC-88EC-0B1313A474B4")]
+    [System.Runtime.InteropServices.CoClassAttribute(typeof(HNAdapterClass))]
+    public interface HNAdapter : IHNAdapter, _IHNAdapterEvents_Event {
+    }
+    
+    [System.Runtime.InteropServices.ComImportAttribute()]
+    [System.Runtime.InteropServices.GuidAttribute("F6154629-A7B0-499C-ACC1-EE44380318AF")]
+    [System.Runtime.InteropServices.CoClassAttribute(typeof(HNAdapterConfigClass))]
+    public interface HNAdapterConfig : IHNAdapterConfig {
+    }
+    
+    [System.Runtime.InteropServices.ComImportAttribute()]
+    [System.Runtime.InteropServices.GuidAttribute("6A8919C0-5B91-4C5E-9EF2-6B6FA3AAA1A5")]
+    [System.Runtime.InteropServices.CoClassAttribute(typeof(HNPSManagerClass))]
+    public interface HNPSManager : IHNPSManager, _IHNPSManagerEvents_Event {
+    }
+    
+    [System.Runtime.InteropServices.ComImportAttribute()]
+    [System.Runtime.InteropServices.GuidAttribute("E0B1A9ED-1FAC-42F5-972C-55B453799B19")]
+    [System.Runtime.InteropServices.CoClassAttribute(typeof(HNPacketClass))]
+    public interface HNPacket : IHNPacket {
+    }
+    
+    [System.Runtime.InteropServices.ComImportAttribute()]
+    [System.Runtime.InteropServices.GuidAttribute("52E6D70A-7ECF-4A48-AEBB-BF18FD40316A")]
+    [System.Runtime.InteropServices.CoClassAttribute(typeof(HNUserFilterClass))]
+    public interface HNUserFilter : IHNUserFilter {
+    }
+    
+    /// <summary>
+    /// The events of _IHNAdapterEvents as .NET events; the event provider advises a sink for each
+    /// handler added.
+    /// </summary>
+    [System.Runtime.InteropServices.ComEventInterfaceAttribute(typeof(_IHNAdapterEvents), typeof(_IHNAdapterEvents_EventProvider))]
+    [System.Runtime.InteropServices.ComVisibleAttribute(false)]
+    public interface _IHNAdapterEvents_Event {
+        
+        event _IHNAdapterEvents_OnStateChangeEventHandler OnStateChange;
+        
+        event _IHNAdapterEvents_OnAsyncSendEventHandler OnAsyncSend;
+        
+        event _IHNAdapterEvents_OnStatisticsEventHandler OnStatistics;
+        
+        event _IHNAdapterEvents_OnPacketRecvEventHandler OnPacketRecv;
+    }
+    
+    [System.Runtime.InteropServices.ComEventInterfaceAttribute(typeof(_IHNPSManagerEvents), typeof(_IHNPSManagerEvents_EventProvider))]
+    [System.Runtime.InteropServices.ComVisibleAttribute(false)]
+    public interface _IHNPSManagerEvents_Event {
+        
+        event _IHNPSManagerEvents_OnConfigChangeEventHandler OnConfigChange;
+    }
 }
 #pragma warning restore 1591

@@ -61,6 +61,20 @@ Module HNPsSdkUtil
     ''' </summary>
     Public Const WM_PKT_RECV As Integer = 291
 
+    ''' <summary>
+    ''' AdapterType of an Ethernet adapter (atEthernet).
+    ''' </summary>
+    Public Enum HNAdapterType_e
+        HNADAPTER_LOCAL_TYPE = 0
+    End Enum
+
+    ' User filter opcodes, built from HN_BPF_Instructions.
+    Public Const USER_FILTER_LD_W_ABS As Short = HN_BPF_Instructions.BPF_LD Or HN_BPF_Instructions.BPF_W Or HN_BPF_Instructions.BPF_ABS
+    Public Const USER_FILTER_LD_H_ABS As Short = HN_BPF_Instructions.BPF_LD Or HN_BPF_Instructions.BPF_H Or HN_BPF_Instructions.BPF_ABS
+    Public Const USER_FILTER_LD_B_ABS As Short = HN_BPF_Instructions.BPF_LD Or HN_BPF_Instructions.BPF_B Or HN_BPF_Instructions.BPF_ABS
+    Public Const USER_FILTER_CMP_JEQ As Short = HN_BPF_Instructions.BPF_JMP Or HN_BPF_Instructions.BPF_JEQ Or HN_BPF_Instructions.BPF_K
+    Public Const USER_FILTER_RET As Short = HN_BPF_Instructions.BPF_RET Or HN_BPF_Instructions.BPF_K
+
     Public Sub HNGetErrorBox(ByVal Err As Long)
 
         Dim strMgs As String
@@ -254,7 +268,7 @@ Module HNPsSdkUtil
         ''' With bManualReset True, the event stays signaled after a wait until ResetEvent is
         ''' called.
         ''' </summary>
-        Public Declare Function CreateEventA Lib "kernel32.dll" (ByVal lpEventAttributes As IntPtr, ByVal bManualReset As Boolean, ByVal bInitialState As Boolean, <MarshalAs(UnmanagedType.AnsiBStr)> ByVal lpName As String) As IntPtr
+        Public Declare Function CreateEventA Lib "kernel32.dll" (ByVal lpEventAttributes As IntPtr, ByVal bManualReset As Boolean, ByVal bInitialState As Boolean, <MarshalAs(UnmanagedType.LPStr)> ByVal lpName As String) As IntPtr
 
         ' in VB True = -1
         Public Declare Function ResetEvent Lib "kernel32.dll" (ByVal hEvent As IntPtr) As Boolean

@@ -215,7 +215,9 @@ Public Class MainForm
         PSUserFilterIcmp.AddCmd(USER_FILTER_LD_B_ABS, 34)
         PSUserFilterIcmp.AddJmp(USER_FILTER_CMP_JEQ, 0, 0, 3)
         PSUserFilterIcmp.AddCmd(USER_FILTER_LD_H_ABS, 38)
-        PSUserFilterIcmp.AddJmp(USER_FILTER_CMP_JEQ, WinSockWarp.htons(FilterId), 0, 1)
+        ' And &HFFFF keeps VB from sign-extending the swapped Short, as BPF's halfword load is
+        ' zero-extended.
+        PSUserFilterIcmp.AddJmp(USER_FILTER_CMP_JEQ, WinSockWarp.htons(FilterId) And &HFFFF, 0, 1)
         PSUserFilterIcmp.AddCmd(USER_FILTER_RET, -1)
         PSUserFilterIcmp.AddCmd(USER_FILTER_RET, 0)
 

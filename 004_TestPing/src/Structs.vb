@@ -13,6 +13,18 @@ Module Structs
     Public Const ICMP_ECHO As Short = &H8S
     Public Const ICMP_ECHOREPLY As Short = 0
 
+    Public Enum EthernetET_e As Short
+        ET_ETHERNET_IP = ETHERTYPE_IP
+        ET_ETHERNET_ARP = ETHERTYPE_ARP
+    End Enum
+    Public Enum AThArpOp_e As Short
+        ARPOP_REQUEST = ARP_OP_ARP_QUERY
+        ARPOP_REPLY = ARP_OP_ARP_RESP
+    End Enum
+    Public Enum AThIpIp_e As Short
+        IPIP_ICMP = IPPROTO_ICMP
+    End Enum
+
     ''' <summary>
     ''' Fields must stay in declaration order with Pack:=1, since nothing may pad between
     ''' members; the struct is 6 + 6 + 2 = 14 bytes.

@@ -1,0 +1,146 @@
+Imports System.Threading
+
+Public Class SimpleVBNETTests
+
+    ''' <summary>
+    ''' Shows the window, initializes the manager and selects hn0, as a user does.
+    ''' </summary>
+    Private Shared Function Started() As Simple_VB_NET.MainForm
+        Dim form As New Simple_VB_NET.MainForm()
+        form.Show()
+        form.Init_Btn.PerformClick()
+        form.NetTree.SelectedNode = form.NetTree.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "hn0")
+        Return form
+    End Function
+
+    Private Shared Function Opened() As Simple_VB_NET.MainForm
+        Dim form = Started()
+        form.Open_Btn.PerformClick()
+        Return form
+    End Function
+
+    Private Shared Function Details(node As TreeNode) As List(Of String)
+        Return node.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToList()
+    End Function
+
+    <Fact>
+    Public Sub InitializeListsTheAdaptersWithTheirConfiguration()
+        OnUiThread(Sub()
+                       Dim form = Started()
+                       Dim adapter = form.NetTree.SelectedNode
+                       Dim mac = String.Join("-", Hn0("address").Split(":"c).Select(Function(b) Hex(Convert.ToByte(b, 16))))
+                       Assert.Contains("MAC Address: " & mac, Details(adapter))
+                       Assert.Contains("Type = atEthernet", Details(adapter))
+                       Assert.Equal({"192.0.2.1 ( 255.255.255.0 ) "}, Details(adapter.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "IP (1) ")))
+                       Assert.Equal("hn0", form.AdapterName_Label.Text)
+                       Assert.Contains("Type = UNKNOWN", Details(form.NetTree.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "lo")))
+                       Boxes(AddressOf form.Close)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub OpenShowsOnLineAndCloseOffLine()
+        OnUiThread(Sub()
+                       Dim form = Opened()
+                       Assert.Equal("ON LINE", form.ConnectStatus_Label.Text)
+                       Assert.Equal(Hn0("speed") & " Mbps", form.LinkSpeed_Label.Text)
+                       form.Close_Btn.PerformClick()
+                       Assert.Equal("OFF LINE", form.ConnectStatus_Label.Text)
+                       Boxes(AddressOf form.Close)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SyncSendSendsTheFramesAndTheTransmittedCounterGrows()
+        OnUiThread(Sub()
+                       Dim form = Opened()
+                       Dim before = CLng(Hn0("statistics/tx_packets"))
+                       form.PktCount_Edit.Text = "3"
+                       form.SyncSend_Btn.PerformClick()
+                       Assert.Equal("3", form.SendPktCount_Label.Text)
+                       Assert.True(Pump(Function() form.FrameTranWithoutErr.Text = CStr(before + 3), 3000))
+                       Boxes(AddressOf form.Close)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AsyncSendShowsTheCountFromOnAsyncSend()
+        OnUiThread(Sub()
+                       Dim form = Opened()
+                       Dim calls As New List(Of Object)
+                       AddHandler form.HNAdapter.OnAsyncSend, Sub(sender, e) calls.Add({sender, Thread.CurrentThread})
+                       form.PktCount_Edit.Text = "4"
+                       form.AsyncSend_Btn.PerformClick()
+                       Assert.True(Pump(Function() form.SendPktCount_Label.Text = "4"))
+                       Assert.Equal({form.HNAdapter, Thread.CurrentThread}, calls.Single())
+                       Boxes(AddressOf form.Close)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FramesFromThePeerShowPerSourceAndInTheFilterCounters()
+        OnUiThread(Sub()
+                       Dim form = Opened()
+                       For i = 1 To 3
+                           FromPeer("echo hello > /dev/udp/192.0.2.1/9")
+                       Next
+                       Dim row As ListViewItem = Nothing
+                       Assert.True(Pump(Function()
+                                            row = form.IPStatistics_LV.Items.Cast(Of ListViewItem)().FirstOrDefault(Function(i) i.Text = "192.0.2.2")
+                                            Return row IsNot Nothing AndAlso row.SubItems(1).Text = "3"
+                                        End Function))
+                       ' Three UDP frames of 14 + 20 + 8 + 6 bytes.
+                       Assert.Equal("144", row.SubItems(2).Text)
+                       ' Every frame the filter gets is accepted or rejected, and each accepted one
+                       ' is handed on.
+                       Assert.True(Pump(Function() CLng(form.Processed.Text) >= 3 AndAlso
+                                            form.Accepted.Text = form.Processed.Text AndAlso
+                                            CLng(form.Received.Text) = CLng(form.Accepted.Text) + CLng(form.Rejected.Text), 3000))
+                       Boxes(AddressOf form.Close)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AsyncStatisticsShowTheCounters()
+        OnUiThread(Sub()
+                       Dim form = Opened()
+                       form.AsyncStatistics_Chk.Checked = True
+                       Dim before = CLng(Hn0("statistics/tx_packets"))
+                       form.PktCount_Edit.Text = "2"
+                       form.SyncSend_Btn.PerformClick()
+                       Assert.True(Pump(Function() form.FrameTranWithoutErr.Text = CStr(before + 2), 3000))
+                       Boxes(AddressOf form.Close)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AboutShowsTheAboutBox()
+        OnUiThread(Sub()
+                       Dim form As New Simple_VB_NET.MainForm()
+                       form.Show()
+                       Assert.Equal({"About"}, Boxes(AddressOf form.About_Btn.PerformClick))
+                       Boxes(AddressOf form.Close)
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ErrorsShowTheirBoxesAndNoCountIsSent()
+        OnUiThread(Sub()
+                       Dim form As New Simple_VB_NET.MainForm()
+                       form.Show()
+                       Assert.Equal({"HNERR_INVALID_HANDLE    "}, Boxes(AddressOf form.Open_Btn.PerformClick))
+                       Assert.Equal({"HNERR_ADAPTER_NOT_OPENED "}, Boxes(AddressOf form.SyncSend_Btn.PerformClick))
+                       Assert.Equal({"HNERR_ADAPTER_NOT_OPENED "}, Boxes(AddressOf form.AsyncSend_Btn.PerformClick))
+                       Assert.Equal({"HNERR_ADAPTER_NOT_OPENED "}, Boxes(AddressOf form.Close_Btn.PerformClick))
+                       form.Init_Btn.PerformClick()
+                       form.NetTree.SelectedNode = form.NetTree.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "hn0")
+                       form.Open_Btn.PerformClick()
+                       Assert.Equal({"HNERR_ADAPTER_ALREADY_OPENED"}, Boxes(AddressOf form.Open_Btn.PerformClick))
+                       form.PktCount_Edit.Text = "0"
+                       Assert.Empty(Boxes(AddressOf form.SyncSend_Btn.PerformClick))
+                       Assert.Equal("0", form.SendPktCount_Label.Text)
+                       Boxes(AddressOf form.Close)
+                   End Sub)
+    End Sub
+
+End Class
