@@ -2,14 +2,23 @@ Imports System.Threading
 
 Public Class SimpleVBNETTests
 
-    ''' <summary>
-    ''' Shows the window, initializes the manager and selects hn0, as a user does.
-    ''' </summary>
-    Private Shared Function Started() As Simple_VB_NET.MainForm
+    Private Shared Function Shown() As Simple_VB_NET.MainForm
         Dim form As New Simple_VB_NET.MainForm()
         form.Show()
+        Return form
+    End Function
+
+    ''' <summary>
+    ''' Initializes the manager and selects hn0, as a user does.
+    ''' </summary>
+    Private Shared Sub SelectHn0(form As Simple_VB_NET.MainForm)
         form.Init_Btn.PerformClick()
         form.NetTree.SelectedNode = form.NetTree.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "hn0")
+    End Sub
+
+    Private Shared Function Started() As Simple_VB_NET.MainForm
+        Dim form = Shown()
+        SelectHn0(form)
         Return form
     End Function
 
@@ -116,8 +125,7 @@ Public Class SimpleVBNETTests
     <Fact>
     Public Sub AboutShowsTheAboutBox()
         OnUiThread(Sub()
-                       Dim form As New Simple_VB_NET.MainForm()
-                       form.Show()
+                       Dim form = Shown()
                        Assert.Equal({"About"}, Boxes(AddressOf form.About_Btn.PerformClick))
                        Boxes(AddressOf form.Close)
                    End Sub)
@@ -126,14 +134,12 @@ Public Class SimpleVBNETTests
     <Fact>
     Public Sub ErrorsShowTheirBoxesAndNoCountIsSent()
         OnUiThread(Sub()
-                       Dim form As New Simple_VB_NET.MainForm()
-                       form.Show()
+                       Dim form = Shown()
                        Assert.Equal({"HNERR_INVALID_HANDLE    "}, Boxes(AddressOf form.Open_Btn.PerformClick))
                        Assert.Equal({"HNERR_ADAPTER_NOT_OPENED "}, Boxes(AddressOf form.SyncSend_Btn.PerformClick))
                        Assert.Equal({"HNERR_ADAPTER_NOT_OPENED "}, Boxes(AddressOf form.AsyncSend_Btn.PerformClick))
                        Assert.Equal({"HNERR_ADAPTER_NOT_OPENED "}, Boxes(AddressOf form.Close_Btn.PerformClick))
-                       form.Init_Btn.PerformClick()
-                       form.NetTree.SelectedNode = form.NetTree.Nodes.Cast(Of TreeNode)().First(Function(n) n.Text = "hn0")
+                       SelectHn0(form)
                        form.Open_Btn.PerformClick()
                        Assert.Equal({"HNERR_ADAPTER_ALREADY_OPENED"}, Boxes(AddressOf form.Open_Btn.PerformClick))
                        form.PktCount_Edit.Text = "0"
