@@ -12,6 +12,7 @@ build() {
 }
 inlab() {
     . stubs/host/lab.sh
+    trap '[ -z "${xvfb:-}" ] || { kill $xvfb; wait $xvfb || true; }' EXIT
     MONO_IOMAP=all ip netns exec hnlab "$PWD/$host" "$@"
 }
 case "$1" in
@@ -19,7 +20,6 @@ build) build ;;
 test)
     build
     packages=$(dotnet nuget locals global-packages --list | sed 's/^global-packages: //')
-    trap '[ -z "${xvfb:-}" ] || kill $xvfb' EXIT
     inlab --debug "$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" tests/bin/Debug/net48/Tests.dll -noappdomain -parallel none ;;
 SimpleVBNET) build && inlab 003_SimpleVBNET/src/bin/Debug/net48/SimpleVBNET.exe ;;
 TestPing) build && inlab 004_TestPing/src/bin/Debug/net48/TestPing.exe ;;

@@ -28,6 +28,15 @@ Public Class SimpleVBNETTests
         Return form
     End Function
 
+    ''' <summary>
+    ''' Whether the form shows hn0's transmitted counter as Linux reports it, and at least atLeast:
+    ''' the lab's kernel sends frames of its own on hn0 too (ARP).
+    ''' </summary>
+    Private Shared Function ShowsTransmitted(form As Simple_VB_NET.MainForm, atLeast As Long) As Boolean
+        Dim shown = Val(form.FrameTranWithoutErr.Text)
+        Return shown >= atLeast AndAlso shown = CLng(Hn0("statistics/tx_packets"))
+    End Function
+
     Private Shared Function Details(node As TreeNode) As List(Of String)
         Return node.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToList()
     End Function
@@ -67,7 +76,7 @@ Public Class SimpleVBNETTests
                        form.PktCount_Edit.Text = "3"
                        form.SyncSend_Btn.PerformClick()
                        Assert.Equal("3", form.SendPktCount_Label.Text)
-                       Assert.True(Pump(Function() form.FrameTranWithoutErr.Text = CStr(before + 3), 3000))
+                       Assert.True(Pump(Function() ShowsTransmitted(form, before + 3), 3000))
                        Boxes(AddressOf form.Close)
                    End Sub)
     End Sub
@@ -117,7 +126,7 @@ Public Class SimpleVBNETTests
                        Dim before = CLng(Hn0("statistics/tx_packets"))
                        form.PktCount_Edit.Text = "2"
                        form.SyncSend_Btn.PerformClick()
-                       Assert.True(Pump(Function() form.FrameTranWithoutErr.Text = CStr(before + 2), 3000))
+                       Assert.True(Pump(Function() ShowsTransmitted(form, before + 2), 3000))
                        Boxes(AddressOf form.Close)
                    End Sub)
     End Sub

@@ -3,7 +3,8 @@
 # two network namespaces joined by a veth pair, hnlab (hn0 192.0.2.1/24) where the programs run
 # and hnpeer (hn1 192.0.2.2/24) that answers them, IPv4 only so that nothing else crosses the
 # link, and starts Xvfb when there is no DISPLAY.
-# Source it: it exports DISPLAY, and sets xvfb to the pid of an Xvfb it started.
+# Source it: it exports DISPLAY, and sets xvfb to the pid of an Xvfb it started, for the caller to
+# kill and wait for.
 ip netns add hnlab 2>/dev/null || true
 ip netns add hnpeer 2>/dev/null || true
 if ! ip -n hnlab link show hn0 >/dev/null 2>&1; then
@@ -19,10 +20,12 @@ done
 ip -n hnlab link set hn0 up
 ip -n hnpeer link set hn1 up
 if [ -z "${DISPLAY:-}" ]; then
-    export DISPLAY=:77
-    if ! [ -e /tmp/.X11-unix/X77 ]; then
-        Xvfb :77 -screen 0 1024x768x24 -nolisten tcp >/dev/null 2>&1 < /dev/null &
-        xvfb=$!
-        for i in $(seq 50); do [ -e /tmp/.X11-unix/X77 ] && break; sleep 0.1; done
-    fi
+    # Xvfb picks a free display and writes its number once it accepts connections; without
+    # -noreset it resets when its last client leaves and may refuse the next one meanwhile.
+    displayfd=$(mktemp -u) && mkfifo "$displayfd"
+    Xvfb -noreset -displayfd 3 -screen 0 1024x768x24 -nolisten tcp 3>"$displayfd" >/dev/null 2>&1 < /dev/null &
+    xvfb=$!
+    read -r display < "$displayfd"
+    rm -f "$displayfd"
+    export DISPLAY=:$display
 fi

@@ -8,6 +8,7 @@
 #include <pthread.h>
 #include <stdlib.h>
 #include <string.h>
+#include <sys/personality.h>
 #include <time.h>
 #include <unistd.h>
 #include <X11/Xlib.h>
@@ -126,6 +127,11 @@ int GetTickCount(void)
 
 int main(int argc, char *argv[])
 {
+    /* Without address randomization the heap starts right after the launcher, far below the
+     * code Mono maps from 1 GiB up; a heap started just below that code can't grow, and malloc
+     * then takes addresses above 4 GiB. */
+    if (!(personality(0xffffffff) & ADDR_NO_RANDOMIZE) && personality(ADDR_NO_RANDOMIZE) != -1)
+        execv("/proc/self/exe", argv);
     mallopt(M_ARENA_MAX, 1);
     mono_dllmap_insert(NULL, "user32", NULL, "__Internal", NULL);
     mono_dllmap_insert(NULL, "kernel32", NULL, "__Internal", NULL);
