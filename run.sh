@@ -13,15 +13,18 @@ build() {
 inlab() {
     . stubs/host/lab.sh
     trap '[ -z "${xvfb:-}" ] || { kill $xvfb; wait $xvfb || true; }' EXIT
-    MONO_IOMAP=all ip netns exec hnlab "$PWD/$host" "$@"
+    MONO_IOMAP=all ip netns exec hnlab "$@"
 }
 case "$1" in
 build) build ;;
 test)
     build
     packages=$(dotnet nuget locals global-packages --list | sed 's/^global-packages: //')
-    inlab --debug "$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" tests/bin/Debug/net48/Tests.dll -noappdomain -parallel none ;;
-SimpleVBNET) build && inlab 003_SimpleVBNET/src/bin/Debug/net48/SimpleVBNET.exe ;;
-TestPing) build && inlab 004_TestPing/src/bin/Debug/net48/TestPing.exe ;;
+    # In a PID namespace of their own, whose next process id is 40000: the tests run with an id
+    # above 32767, as programs often do on Windows.
+    inlab unshare --pid --fork --mount-proc sh -c 'echo 39999 > /proc/sys/kernel/ns_last_pid; "$@"' sh \
+        "$PWD/$host" --debug "$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" tests/bin/Debug/net48/Tests.dll -noappdomain -parallel none ;;
+SimpleVBNET) build && inlab "$PWD/$host" 003_SimpleVBNET/src/bin/Debug/net48/SimpleVBNET.exe ;;
+TestPing) build && inlab "$PWD/$host" 004_TestPing/src/bin/Debug/net48/TestPing.exe ;;
 *) echo "usage: $0 build|test|SimpleVBNET|TestPing" >&2; exit 2 ;;
 esac

@@ -109,6 +109,11 @@ Public Class SimpleVBNETTests
                                         End Function))
                        ' Three UDP frames of 14 + 20 + 8 + 6 bytes.
                        Assert.Equal("144", row.SubItems(2).Text)
+                       ' The byte count of a source goes on past 2^31.
+                       row.SubItems(2).Text = "2147483600"
+                       FromPeer("echo hello > /dev/udp/192.0.2.1/9")
+                       Assert.Empty(Boxes(Sub() Assert.True(Pump(Function() row.SubItems(1).Text = "4"))))
+                       Assert.Equal("2147483648", row.SubItems(2).Text)
                        ' Every frame the filter gets is accepted or rejected, and each accepted one
                        ' is handed on.
                        Assert.True(Pump(Function() CLng(form.Processed.Text) >= 3 AndAlso
@@ -127,6 +132,32 @@ Public Class SimpleVBNETTests
                        form.PktCount_Edit.Text = "2"
                        form.SyncSend_Btn.PerformClick()
                        Assert.True(Pump(Function() ShowsTransmitted(form, before + 2), 3000))
+                       Boxes(AddressOf form.Close)
+                   End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' An adapter whose transmitted counter has a high word of 1 and a low word of 2^31 + 5.
+    ''' </summary>
+    Private Class LargeCounterAdapter
+        Inherits AxHNPSSDK_XLib.AxHNAdapter
+
+        Public Overrides Function Get_TranWithoutErr(ByRef pHiValue As Integer) As Integer
+            pHiValue = 1
+            Return &H80000005
+        End Function
+    End Class
+
+    <Fact>
+    Public Sub CountersWithALowWordOf2To31OrMoreShowTheir64BitValue()
+        OnUiThread(Sub()
+                       Dim form As New Simple_VB_NET.MainForm()
+                       form.HNAdapter = New LargeCounterAdapter()
+                       form.Show()
+                       SelectHn0(form)
+                       form.Open_Btn.PerformClick()
+                       Assert.True(Pump(Function() form.FrameTranWithoutErr.Text <> "0", 3000))
+                       Assert.Equal("6442450949", form.FrameTranWithoutErr.Text)
                        Boxes(AddressOf form.Close)
                    End Sub)
     End Sub

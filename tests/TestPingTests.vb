@@ -31,6 +31,8 @@ Public Class TestPingTests
     <Fact>
     Public Sub PingListsTheRepliesAndClearEmptiesThem()
         OnUiThread(Sub()
+                       ' run.sh gives the tests a process id above 32767, the ping's identifier.
+                       Assert.True(Diagnostics.Process.GetCurrentProcess().Id > 32767)
                        Dim form = Opened()
                        form.IPDst_TextBox.Text = "192.0.2.2"
                        form.SendCount_NUpDown.Value = 3

@@ -83,6 +83,9 @@ namespace HNPSSDK_XLib
             System.Threading.Monitor.Enter(this);
             try
             {
+                // No handler was added, or the last one was removed: nothing to remove.
+                if (m_aEventSinkHelpers == null)
+                    return;
                 // count covers helpers of every event, not just OnPacketRecv. It is read before
                 // RemoveAt, so a value of 1 means this was the last helper of any kind.
                 int count = m_aEventSinkHelpers.Count;
@@ -160,6 +163,8 @@ namespace HNPSSDK_XLib
             System.Threading.Monitor.Enter(this);
             try
             {
+                if (m_aEventSinkHelpers == null)
+                    return;
                 int count = m_aEventSinkHelpers.Count;
                 for (int index = 0; index < count; index++)
                 {
@@ -232,6 +237,8 @@ namespace HNPSSDK_XLib
             System.Threading.Monitor.Enter(this);
             try
             {
+                if (m_aEventSinkHelpers == null)
+                    return;
                 int count = m_aEventSinkHelpers.Count;
                 for (int index = 0; index < count; index++)
                 {
@@ -300,6 +307,8 @@ namespace HNPSSDK_XLib
             System.Threading.Monitor.Enter(this);
             try
             {
+                if (m_aEventSinkHelpers == null)
+                    return;
                 int count = m_aEventSinkHelpers.Count;
                 for (int index = 0; index < count; index++)
                 {

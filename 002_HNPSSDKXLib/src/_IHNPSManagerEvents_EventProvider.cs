@@ -82,6 +82,9 @@ namespace HNPSSDK_XLib
             System.Threading.Monitor.Enter(this);
             try
             {
+                // No handler was added, or the last one was removed: nothing to remove.
+                if (m_aEventSinkHelpers == null)
+                    return;
                 // count is read before RemoveAt, so a value of 1 means the list is now empty.
                 int count = m_aEventSinkHelpers.Count;
                 for (int index = 0; index < count; index++)

@@ -195,7 +195,7 @@ Partial Class MainForm
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(96, 20)
         Me.Label4.TabIndex = 20
-        Me.Label4.Text = "Count of packets"
+        Me.Label4.Text = "Packet content"
         Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'PktCount_Edit

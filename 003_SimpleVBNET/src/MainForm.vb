@@ -323,41 +323,41 @@ Public Class MainForm
 
         LowVal = HNAdapter.Get_TranWithoutErr(HighVal)
         ' The call returns the low 32 bits and fills HighVal with the high 32 bits; the
-        ' literal is a Long, so the product is computed in 64 bits. Example: HighVal 1 and
-        ' LowVal 5 give 4294967301.
-        Dim Val As Long = HighVal * 4294967296 + LowVal
+        ' literal is a Long, so the product is computed in 64 bits, and And &HFFFFFFFFL takes
+        ' the low word unsigned. Example: HighVal 1 and LowVal 5 give 4294967301.
+        Dim Val As Long = HighVal * 4294967296 + (LowVal And &HFFFFFFFFL)
         FrameTranWithoutErr.Text = Val.ToString()
 
         LowVal = HNAdapter.Get_TranWithErr(HighVal)
-        Val = HighVal * 4294967296 + LowVal
+        Val = HighVal * 4294967296 + (LowVal And &HFFFFFFFFL)
         FrameTranWithErr.Text = Val.ToString()
 
         LowVal = HNAdapter.Get_RecvWithoutErr(HighVal)
-        Val = HighVal * 4294967296 + LowVal
+        Val = HighVal * 4294967296 + (LowVal And &HFFFFFFFFL)
         FrameRecvWithoutErr.Text = Val.ToString()
 
         LowVal = HNAdapter.Get_RecvWithErr(HighVal)
-        Val = HighVal * 4294967296 + LowVal
+        Val = HighVal * 4294967296 + (LowVal And &HFFFFFFFFL)
         FrameRecvWithErr.Text = Val.ToString()
 
         LowVal = HNAdapter.Get_Missed(HighVal)
-        Val = HighVal * 4294967296 + LowVal
+        Val = HighVal * 4294967296 + (LowVal And &HFFFFFFFFL)
         FrameMissed.Text = Val.ToString()
 
         LowVal = HNAdapter.Get_RecvCount(HighVal)
-        Val = HighVal * 4294967296 + LowVal
+        Val = HighVal * 4294967296 + (LowVal And &HFFFFFFFFL)
         Received.Text = Val.ToString()
 
         LowVal = HNAdapter.Get_AcceptCount(HighVal)
-        Val = HighVal * 4294967296 + LowVal
+        Val = HighVal * 4294967296 + (LowVal And &HFFFFFFFFL)
         Accepted.Text = Val.ToString()
 
         LowVal = HNAdapter.Get_RejectCount(HighVal)
-        Val = HighVal * 4294967296 + LowVal
+        Val = HighVal * 4294967296 + (LowVal And &HFFFFFFFFL)
         Rejected.Text = Val.ToString()
 
         LowVal = HNAdapter.Get_ProcessCount(HighVal)
-        Val = HighVal * 4294967296 + LowVal
+        Val = HighVal * 4294967296 + (LowVal And &HFFFFFFFFL)
         Processed.Text = Val.ToString()
 
     End Sub
@@ -472,6 +472,7 @@ Public Class MainForm
             Dim strIp As String
             Dim foundItem As System.Windows.Forms.ListViewItem = Nothing
             Dim value As Integer
+            Dim bytes As Long
             Dim currentItem As System.Windows.Forms.ListViewItem = Nothing
 
             ' Sorting is Ascending, so rows move as addresses are added; a row is found by the
@@ -500,8 +501,8 @@ Public Class MainForm
                 ' packet and WParam bytes, and writes it again.
                 value = CInt(foundItem.SubItems(1).Text) + 1
                 foundItem.SubItems(1).Text = value.ToString()
-                value = CInt(foundItem.SubItems(2).Text) + m.WParam.ToInt32()
-                foundItem.SubItems(2).Text = value.ToString()
+                bytes = CLng(foundItem.SubItems(2).Text) + m.WParam.ToInt32()
+                foundItem.SubItems(2).Text = bytes.ToString()
             End If
 
             ' The custom message is still passed on to the base handler after the counts are

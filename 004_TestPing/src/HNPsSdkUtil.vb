@@ -229,11 +229,12 @@ Module HNPsSdkUtil
     End Function
 
     Public Function VarPtr(ByVal Ob As Object) As IntPtr
-        ' Pinning stops the GC from moving the object, so the returned address stays valid for
-        ' native code. Alloc with Pinned throws ArgumentException unless the object is
-        ' blittable, such as a primitive array.
+        ' The handle is freed before returning, so the object is not left pinned and the
+        ' address holds only until the GC next moves it: use it at once. Alloc with Pinned
+        ' throws ArgumentException unless the object is blittable, such as a primitive array.
         Dim hd As GCHandle = GCHandle.Alloc(Ob, GCHandleType.Pinned)
         Dim ptr As IntPtr = hd.AddrOfPinnedObject()
+        hd.Free()
         Return ptr
     End Function
 

@@ -202,7 +202,9 @@ Public Class MainForm
         DstMacAddr = Marshal.PtrToStructure(pDstMacAddr, GetType(Structs.ETHERNET_ADDR))
 
         '«Ó¿’hIcmpEvent
-        FilterId = KernelWarp.GetCurrentProcessId()
+        ' The identifier is the process id's low 16 bits; the shifts keep them as a signed Short,
+        ' so an id above 32767 does not overflow.
+        FilterId = (KernelWarp.GetCurrentProcessId() << 16) >> 16
         PSUserFilterIcmp.Clear()
         ' Accepts only IPv4 ICMP (protocol byte 23) from the target (source at 26), with ICMP type
         ' 0 at 34 and this process's identifier at 38, so other pings are ignored.
