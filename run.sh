@@ -24,7 +24,7 @@ test)
     # above 32767, as programs often do on Windows.
     inlab unshare --pid --fork --mount-proc sh -c 'echo 39999 > /proc/sys/kernel/ns_last_pid; "$@"' sh \
         "$PWD/$host" --debug "$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" tests/bin/Debug/net48/Tests.dll -noappdomain -parallel none ;;
-SimpleVBNET) build && inlab "$PWD/$host" 003_SimpleVBNET/src/bin/Debug/net48/SimpleVBNET.exe ;;
-TestPing) build && inlab "$PWD/$host" 004_TestPing/src/bin/Debug/net48/TestPing.exe ;;
+SimpleVBNET) build && inlab "$PWD/$host" SimpleVBNET/bin/Debug/net48/SimpleVBNET.exe ;;
+TestPing) build && inlab "$PWD/$host" TestPing/bin/Debug/net48/TestPing.exe ;;
 *) echo "usage: $0 build|test|SimpleVBNET|TestPing" >&2; exit 2 ;;
 esac
