@@ -40,7 +40,7 @@ namespace HNPSSDK_XLib
         public int k;
     }
 
-    [ComImport, Guid("CE5DF27A-2119-4F8A-8E32-8E000A6EC011"), ClassInterface((short) 0), TypeLibType((short) 2), ComSourceInterfaces(typeof(_IHNAdapterEvents))]
+    [ComImport, Guid("CE5DF27A-2119-4F8A-8E32-8E000A6EC011"), ClassInterface(ClassInterfaceType.None), TypeLibType(TypeLibTypeFlags.FCanCreate), ComSourceInterfaces(typeof(_IHNAdapterEvents))]
     public class HNAdapterClass : IHNAdapter, HNAdapter, _IHNAdapterEvents_Event
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
@@ -81,40 +81,40 @@ namespace HNPSSDK_XLib
         [DispId(15)]
         public virtual extern int Get_RejectCount(out int pHiValue);
         [MethodImpl(MethodImplOptions.InternalCall)]
-        [DispId(0x10)]
+        [DispId(16)]
         public virtual extern int Get_ProcessCount(out int pHiValue);
         [MethodImpl(MethodImplOptions.InternalCall)]
-        [DispId(0x11)]
+        [DispId(17)]
         public virtual extern int Get_TranWithoutErr(out int pHiValue);
         [MethodImpl(MethodImplOptions.InternalCall)]
-        [DispId(0x12)]
+        [DispId(18)]
         public virtual extern int Get_RecvWithoutErr(out int pHiValue);
         [MethodImpl(MethodImplOptions.InternalCall)]
-        [DispId(0x13)]
+        [DispId(19)]
         public virtual extern int Get_TranWithErr(out int pHiValue);
         [MethodImpl(MethodImplOptions.InternalCall)]
         [DispId(20)]
         public virtual extern int Get_RecvWithErr(out int pHiValue);
         [MethodImpl(MethodImplOptions.InternalCall)]
-        [DispId(0x15)]
+        [DispId(21)]
         public virtual extern int Get_Missed(out int pHiValue);
         [MethodImpl(MethodImplOptions.InternalCall)]
-        [DispId(0x16)]
+        [DispId(22)]
         public virtual extern int SyncSend([In] int pPacket, [In] int PacketSize);
         [MethodImpl(MethodImplOptions.InternalCall)]
-        [DispId(0x17)]
+        [DispId(23)]
         public virtual extern int AsyncSend([In] int pPacket, [In] int PacketSize, [In] int Count, [In] int Key);
         [MethodImpl(MethodImplOptions.InternalCall)]
-        [DispId(0x18)]
+        [DispId(24)]
         public virtual extern int UpdateUserStatistics();
         [MethodImpl(MethodImplOptions.InternalCall)]
-        [DispId(0x19)]
+        [DispId(25)]
         public virtual extern int UpdateAdapterStatistics();
         /// <summary>
         /// StatisticsType takes HNStatisticsType values passed as int.
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall)]
-        [DispId(0x1a)]
+        [DispId(26)]
         public virtual extern int Get_AsyncStatistics([In] int StatisticsType);
         public virtual extern event _IHNAdapterEvents_OnStateChangeEventHandler OnStateChange;
         public virtual extern event _IHNAdapterEvents_OnAsyncSendEventHandler OnAsyncSend;
@@ -122,7 +122,7 @@ namespace HNPSSDK_XLib
         public virtual extern event _IHNAdapterEvents_OnPacketRecvEventHandler OnPacketRecv;
     }
 
-    [ClassInterface((short) 0), TypeLibType((short) 2), Guid("CF1F96C7-9C69-4541-A119-EC069860DB8B"), ComImport]
+    [ClassInterface(ClassInterfaceType.None), TypeLibType(TypeLibTypeFlags.FCanCreate), Guid("CF1F96C7-9C69-4541-A119-EC069860DB8B"), ComImport]
     public class HNAdapterConfigClass : IHNAdapterConfig, HNAdapterConfig
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
@@ -168,27 +168,27 @@ namespace HNPSSDK_XLib
         [DispId(16)]
         public virtual extern int IpDhcpCount { [MethodImpl(MethodImplOptions.InternalCall)] get; }
         [MethodImpl(MethodImplOptions.InternalCall)]
-        [DispId(0x11)]
+        [DispId(17)]
         [return: MarshalAs(UnmanagedType.BStr)]
         public virtual extern string Get_IpDhcp([In] int Index);
         [DispId(18)]
         public virtual extern int IpGatewayCount { [MethodImpl(MethodImplOptions.InternalCall)] get; }
         [MethodImpl(MethodImplOptions.InternalCall)]
-        [DispId(0x13)]
+        [DispId(19)]
         [return: MarshalAs(UnmanagedType.BStr)]
         public virtual extern string Get_IpGateway([In] int Index);
         [DispId(20)]
         public virtual extern int IpDnsCount { [MethodImpl(MethodImplOptions.InternalCall)] get; }
         [MethodImpl(MethodImplOptions.InternalCall)]
-        [DispId(0x15)]
+        [DispId(21)]
         [return: MarshalAs(UnmanagedType.BStr)]
         public virtual extern string Get_IpDns([In] int Index);
         [MethodImpl(MethodImplOptions.InternalCall)]
-        [DispId(0x16)]
+        [DispId(22)]
         public virtual extern int Update([In] int ChangeType);
     }
 
-    [ComImport, TypeLibType((short) 2), ClassInterface((short) 0), Guid("CD270D59-762C-440C-8E5D-1E50D7F6E60C"), ComSourceInterfaces(typeof(_IHNPSManagerEvents))]
+    [ComImport, TypeLibType(TypeLibTypeFlags.FCanCreate), ClassInterface(ClassInterfaceType.None), Guid("CD270D59-762C-440C-8E5D-1E50D7F6E60C"), ComSourceInterfaces(typeof(_IHNPSManagerEvents))]
     public class HNPSManagerClass : IHNPSManager, HNPSManager, _IHNPSManagerEvents_Event
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
@@ -212,7 +212,7 @@ namespace HNPSSDK_XLib
         public virtual extern event _IHNPSManagerEvents_OnConfigChangeEventHandler OnConfigChange;
     }
 
-    [ClassInterface((short) 0), Guid("4DF7BD54-C289-459E-9CB6-D1B6F05F4ACF"), TypeLibType((short) 2), ComImport]
+    [ClassInterface(ClassInterfaceType.None), Guid("4DF7BD54-C289-459E-9CB6-D1B6F05F4ACF"), TypeLibType(TypeLibTypeFlags.FCanCreate), ComImport]
     public class HNPacketClass : IHNPacket, HNPacket
     {
         [MethodImpl(MethodImplOptions.InternalCall)]
@@ -316,35 +316,35 @@ namespace HNPSSDK_XLib
         /// Each sink method forwards its event only when a handler is set. With no subscriber, the
         /// event is dropped silently.
         /// </summary>
-        public void OnPacketRecv(int a, int b, int c, int d, int e, int f)
+        public void OnPacketRecv(int pPacket, int PacketSize, int LowNumberID, int HiNumberID, int LowTimeStamp, int HiTimeStamp)
         {
             if (this.m_OnPacketRecvDelegate != null)
             {
-                this.m_OnPacketRecvDelegate(a, b, c, d, e, f);
+                this.m_OnPacketRecvDelegate(pPacket, PacketSize, LowNumberID, HiNumberID, LowTimeStamp, HiTimeStamp);
             }
         }
 
-        public void OnStatistics(int a, int b, int c)
+        public void OnStatistics(int StatisticsType, int LowValue, int HiValue)
         {
             if (this.m_OnStatisticsDelegate != null)
             {
-                this.m_OnStatisticsDelegate(a, b, c);
+                this.m_OnStatisticsDelegate(StatisticsType, LowValue, HiValue);
             }
         }
 
-        public void OnAsyncSend(int a, int b)
+        public void OnAsyncSend(int Key, int Count)
         {
             if (this.m_OnAsyncSendDelegate != null)
             {
-                this.m_OnAsyncSendDelegate(a, b);
+                this.m_OnAsyncSendDelegate(Key, Count);
             }
         }
 
-        public void OnStateChange(int a)
+        public void OnStateChange(int State)
         {
             if (this.m_OnStateChangeDelegate != null)
             {
-                this.m_OnStateChangeDelegate(a);
+                this.m_OnStateChangeDelegate(State);
             }
         }
 
@@ -368,11 +368,11 @@ namespace HNPSSDK_XLib
         public _IHNPSManagerEvents_OnConfigChangeEventHandler m_OnConfigChangeDelegate;
         public int m_dwCookie;
 
-        public void OnConfigChange(int a, int b)
+        public void OnConfigChange(int hConfig, int ChangeType)
         {
             if (this.m_OnConfigChangeDelegate != null)
             {
-                this.m_OnConfigChangeDelegate(a, b);
+                this.m_OnConfigChangeDelegate(hConfig, ChangeType);
             }
         }
 

@@ -461,12 +461,12 @@ namespace HNPSSDK_XLib {
     }
     
     /// <summary>
-    /// TypeLibType 4160 is FDual|FDispatchable (0x1000|0x40). For a ComImport interface the vtable
-    /// slot is taken from declaration order, so methods must not be reordered, inserted or removed.
+    /// For a dual ComImport interface the vtable slot is taken from declaration order, so methods
+    /// must not be reordered, inserted or removed.
     /// </summary>
     [System.Runtime.InteropServices.ComImportAttribute()]
     [System.Runtime.InteropServices.GuidAttribute("9009E70D-01E7-4EDC-88EC-0B1313A474B4")]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4160)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FDual | System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)]
     public interface IHNAdapter {
         
         [System.Runtime.InteropServices.DispIdAttribute(1)]
@@ -623,7 +623,7 @@ namespace HNPSSDK_XLib {
     
     [System.Runtime.InteropServices.ComImportAttribute()]
     [System.Runtime.InteropServices.GuidAttribute("F6154629-A7B0-499C-ACC1-EE44380318AF")]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4160)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FDual | System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)]
     public interface IHNAdapterConfig {
         
         [System.Runtime.InteropServices.DispIdAttribute(1)]
@@ -765,7 +765,7 @@ namespace HNPSSDK_XLib {
     
     [System.Runtime.InteropServices.ComImportAttribute()]
     [System.Runtime.InteropServices.GuidAttribute("6A8919C0-5B91-4C5E-9EF2-6B6FA3AAA1A5")]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4160)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FDual | System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)]
     public interface IHNPSManager {
         
         /// <summary>
@@ -805,7 +805,7 @@ namespace HNPSSDK_XLib {
     
     [System.Runtime.InteropServices.ComImportAttribute()]
     [System.Runtime.InteropServices.GuidAttribute("E0B1A9ED-1FAC-42F5-972C-55B453799B19")]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4160)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FDual | System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)]
     public interface IHNPacket {
         
         [System.Runtime.InteropServices.DispIdAttribute(1)]
@@ -852,7 +852,7 @@ namespace HNPSSDK_XLib {
     
     [System.Runtime.InteropServices.ComImportAttribute()]
     [System.Runtime.InteropServices.GuidAttribute("52E6D70A-7ECF-4A48-AEBB-BF18FD40316A")]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4160)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FDual | System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)]
     public interface IHNUserFilter {
         
         [System.Runtime.InteropServices.DispIdAttribute(1)]
@@ -903,13 +903,13 @@ namespace HNPSSDK_XLib {
     }
     
     /// <summary>
-    /// A dispatch-only source interface (FDispatchable = 4096). Dispatch uses the DispIds, so they
-    /// must match the native component's event numbering.
+    /// A dispatch-only source interface. Dispatch uses the DispIds, so they must match the native
+    /// component's event numbering.
     /// </summary>
     [System.Runtime.InteropServices.ComImportAttribute()]
     [System.Runtime.InteropServices.GuidAttribute("4637A810-3CEB-4A64-A4EE-2C465200B331")]
     [System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4096)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)]
     public interface _IHNAdapterEvents {
         
         [System.Runtime.InteropServices.DispIdAttribute(1)]
@@ -957,7 +957,7 @@ namespace HNPSSDK_XLib {
     [System.Runtime.InteropServices.ComImportAttribute()]
     [System.Runtime.InteropServices.GuidAttribute("666DFDC1-4832-4ED0-9911-70FA33F9CE27")]
     [System.Runtime.InteropServices.InterfaceTypeAttribute(System.Runtime.InteropServices.ComInterfaceType.InterfaceIsIDispatch)]
-    [System.Runtime.InteropServices.TypeLibTypeAttribute(((short)(4096)))]
+    [System.Runtime.InteropServices.TypeLibTypeAttribute(System.Runtime.InteropServices.TypeLibTypeFlags.FDispatchable)]
     public interface _IHNPSManagerEvents {
         
         /// <summary>

@@ -32,10 +32,10 @@ namespace HNPSSDK_XLib
             // A failure here throws before m_ConnectionPoint is set, so it stays null and the next
             // add of any of the four events retries Init.
             m_ConnectionPointContainer.FindConnectionPoint(ref g, out target_connPoint);
-            m_ConnectionPoint = (System.Runtime.InteropServices.UCOMIConnectionPoint)target_connPoint;
+            m_ConnectionPoint = target_connPoint;
             // One list holds the helpers for all four events, and each helper has exactly one
             // delegate field set.
-            m_aEventSinkHelpers = new System.Collections.ArrayList(); ;
+            m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
         /// <summary>

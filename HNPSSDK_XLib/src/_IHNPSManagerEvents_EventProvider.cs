@@ -34,8 +34,8 @@ namespace HNPSSDK_XLib
             // A failure here throws before m_ConnectionPoint is set, so it stays null and the next
             // add runs Init again.
             m_ConnectionPointContainer.FindConnectionPoint(ref g, out target_connPoint);
-            m_ConnectionPoint = (System.Runtime.InteropServices.UCOMIConnectionPoint)target_connPoint;
-            m_aEventSinkHelpers = new System.Collections.ArrayList(); ;
+            m_ConnectionPoint = target_connPoint;
+            m_aEventSinkHelpers = new System.Collections.ArrayList();
         }
 
         /// <summary>
