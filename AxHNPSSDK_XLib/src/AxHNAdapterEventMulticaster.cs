@@ -1,7 +1,5 @@
 namespace AxHNPSSDK_XLib
 {
-	using AxHost = System.Windows.Forms.AxHost;
-
 	/// <summary>
 	///Wraps the managed code events thrown by native or unmanaged code in the AxHost Interop DLL.
 	///Raises field events for each event thrown by the Native code, with the 

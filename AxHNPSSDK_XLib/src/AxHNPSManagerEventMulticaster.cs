@@ -1,9 +1,3 @@
-using System.Windows;
-using System.Windows.Forms;
-using System.ComponentModel.Design;
-using System.Runtime.CompilerServices;
-using AxHNPSSDK_XLib;
-
 namespace AxHNPSSDK_XLib
 {
 	/// <summary>
