@@ -47,7 +47,7 @@ Public Class MainForm
         HNAdapter.UserFilter = HNUserFilter.CtlHandle()
         ' -1 is the COM True value that switches the user filter on.
         HNAdapter.UserFilterActive = -1
-        HNAdapter.MacFilter = 8
+        HNAdapter.MacFilter = HNMacFilter.mfAll
     End Sub
 
     '
@@ -72,9 +72,9 @@ Public Class MainForm
         Dim adapter As Long
         Dim uiResult As Long
 
-        Dim longVar As Long
-        Dim stringVar As String
-        Dim byteVar As Byte
+        Dim macAddrSize As Long
+        Dim nodeText As String
+        Dim macByte As Byte
 
         Dim i As Integer, j As Integer, k As Integer, l As Integer
 
@@ -105,115 +105,115 @@ Public Class MainForm
             nodeAdapter.Tag = HNAdapterConfig.CtlHandle
 
             If HNAdapterConfig.AccessibleState Then
-                stringVar = "Accesseble ( YES )"
+                nodeText = "Accesseble ( YES )"
             Else
-                stringVar = "Accesseble ( NO )"
+                nodeText = "Accesseble ( NO )"
             End If
-            nodeAdapter.Nodes.Add(stringVar)
+            nodeAdapter.Nodes.Add(nodeText)
 
-            stringVar = "Name " & HNAdapterConfig.AdapterName
-            nodeAdapter.Nodes.Add(stringVar)
+            nodeText = "Name " & HNAdapterConfig.AdapterName
+            nodeAdapter.Nodes.Add(nodeText)
 
             Select Case HNAdapterConfig.AdapterType
-                Case 0
-                    stringVar = "Type = atEthernet"
-                Case 1
-                    stringVar = "Type = atTokenRing"
-                Case 2
-                    stringVar = "Type = atFDDI"
-                Case 3
-                    stringVar = "Type = atWAN"
+                Case HNNetAdapterType.atEthernet
+                    nodeText = "Type = atEthernet"
+                Case HNNetAdapterType.atTokenRing
+                    nodeText = "Type = atTokenRing"
+                Case HNNetAdapterType.atFDDI
+                    nodeText = "Type = atFDDI"
+                Case HNNetAdapterType.atWAN
+                    nodeText = "Type = atWAN"
                 Case Else
-                    stringVar = "Type = UNKNOWN"
+                    nodeText = "Type = UNKNOWN"
             End Select
-            nodeAdapter.Nodes.Add(stringVar)
+            nodeAdapter.Nodes.Add(nodeText)
 
             If HNAdapterConfig.ZeroBroadcastState Then
-                stringVar = "ZeroBroadcast ( YES )"
+                nodeText = "ZeroBroadcast ( YES )"
             Else
-                stringVar = "ZeroBroadcast ( NO )"
+                nodeText = "ZeroBroadcast ( NO )"
             End If
-            nodeAdapter.Nodes.Add(stringVar)
+            nodeAdapter.Nodes.Add(nodeText)
 
             If HNAdapterConfig.DhcpState Then
-                stringVar = "DHCP Enabled ( YES )"
+                nodeText = "DHCP Enabled ( YES )"
             Else
-                stringVar = "DHCP Enabled ( NO )"
+                nodeText = "DHCP Enabled ( NO )"
             End If
-            nodeAdapter.Nodes.Add(stringVar)
+            nodeAdapter.Nodes.Add(nodeText)
 
-            stringVar = "MaxPacketSize " & HNAdapterConfig.MaxPacketSize
-            nodeAdapter.Nodes.Add(stringVar)
+            nodeText = "MaxPacketSize " & HNAdapterConfig.MaxPacketSize
+            nodeAdapter.Nodes.Add(nodeText)
 
-            stringVar = "MACHeaderSize " & HNAdapterConfig.MACHeaderSize
-            nodeAdapter.Nodes.Add(stringVar)
+            nodeText = "MACHeaderSize " & HNAdapterConfig.MACHeaderSize
+            nodeAdapter.Nodes.Add(nodeText)
 
-            longVar = HNAdapterConfig.MACAddrSize
-            stringVar = "MACAddrSize " & longVar
-            nodeAdapter.Nodes.Add(stringVar)
+            macAddrSize = HNAdapterConfig.MACAddrSize
+            nodeText = "MACAddrSize " & macAddrSize
+            nodeAdapter.Nodes.Add(nodeText)
 
-            stringVar = "MAC Address: "
-            If longVar > 0 Then
+            nodeText = "MAC Address: "
+            If macAddrSize > 0 Then
                 Dim MacBuff As IntPtr
 
                 ' 32 bytes are allocated and the same size is passed, and the loop then reads
                 ' MACAddrSize bytes from the buffer.
                 MacBuff = System.Runtime.InteropServices.Marshal.AllocHGlobal(32)
                 HNAdapterConfig.Get_MACAddress(MacBuff.ToInt32(), 32)
-                For i = 0 To longVar - 1
-                    byteVar = System.Runtime.InteropServices.Marshal.ReadByte(MacBuff, i)
+                For i = 0 To macAddrSize - 1
+                    macByte = System.Runtime.InteropServices.Marshal.ReadByte(MacBuff, i)
                     ' Hex gives no leading zero, so bytes 0 and 10 show as 0 and A, not 00 and
                     ' 0A.
-                    stringVar = stringVar & Hex(byteVar)
+                    nodeText = nodeText & Hex(macByte)
 
-                    If (i + 1) <> longVar Then
-                        stringVar = stringVar & "-"
+                    If (i + 1) <> macAddrSize Then
+                        nodeText = nodeText & "-"
                     End If
                 Next
 
                 System.Runtime.InteropServices.Marshal.FreeHGlobal(MacBuff)
             End If
 
-            nodeAdapter.Nodes.Add(stringVar)
+            nodeAdapter.Nodes.Add(nodeText)
 
-            stringVar = "IP (" & HNAdapterConfig.IpCount & ") "
-            nodeChildList = nodeAdapter.Nodes.Add(stringVar)
+            nodeText = "IP (" & HNAdapterConfig.IpCount & ") "
+            nodeChildList = nodeAdapter.Nodes.Add(nodeText)
 
             If HNAdapterConfig.IpCount > 0 Then
                 For i = 0 To HNAdapterConfig.IpCount - 1
                     ' The same index pairs each address with its own mask.
-                    stringVar = HNAdapterConfig.Get_Ip(i) & " ( " & HNAdapterConfig.Get_SubnetMask(i) & " ) "
-                    nodeChildList.Nodes.Add(stringVar)
+                    nodeText = HNAdapterConfig.Get_Ip(i) & " ( " & HNAdapterConfig.Get_SubnetMask(i) & " ) "
+                    nodeChildList.Nodes.Add(nodeText)
                 Next
             End If
 
-            stringVar = "DNS (" & HNAdapterConfig.IpDnsCount & ") "
-            nodeChildList = nodeAdapter.Nodes.Add(stringVar)
+            nodeText = "DNS (" & HNAdapterConfig.IpDnsCount & ") "
+            nodeChildList = nodeAdapter.Nodes.Add(nodeText)
 
             If HNAdapterConfig.IpDnsCount > 0 Then
                 For j = 0 To HNAdapterConfig.IpDnsCount - 1
-                    stringVar = HNAdapterConfig.Get_IpDns(j)
-                    nodeChildList.Nodes.Add(stringVar)
+                    nodeText = HNAdapterConfig.Get_IpDns(j)
+                    nodeChildList.Nodes.Add(nodeText)
                 Next
             End If
 
-            stringVar = "DHCP (" & HNAdapterConfig.IpDhcpCount & ") "
-            nodeChildList = nodeAdapter.Nodes.Add(stringVar)
+            nodeText = "DHCP (" & HNAdapterConfig.IpDhcpCount & ") "
+            nodeChildList = nodeAdapter.Nodes.Add(nodeText)
 
             If HNAdapterConfig.IpDhcpCount > 0 Then
                 For k = 0 To HNAdapterConfig.IpDhcpCount - 1
-                    stringVar = HNAdapterConfig.Get_IpDhcp(k)
-                    nodeChildList.Nodes.Add(stringVar)
+                    nodeText = HNAdapterConfig.Get_IpDhcp(k)
+                    nodeChildList.Nodes.Add(nodeText)
                 Next
             End If
 
-            stringVar = "Gateway (" & HNAdapterConfig.IpGatewayCount & ") "
-            nodeChildList = nodeAdapter.Nodes.Add(stringVar)
+            nodeText = "Gateway (" & HNAdapterConfig.IpGatewayCount & ") "
+            nodeChildList = nodeAdapter.Nodes.Add(nodeText)
 
             If HNAdapterConfig.IpGatewayCount > 0 Then
                 For l = 0 To HNAdapterConfig.IpGatewayCount - 1
-                    stringVar = HNAdapterConfig.Get_IpGateway(l)
-                    nodeChildList.Nodes.Add(stringVar)
+                    nodeText = HNAdapterConfig.Get_IpGateway(l)
+                    nodeChildList.Nodes.Add(nodeText)
                 Next
             End If
 
@@ -298,15 +298,15 @@ Public Class MainForm
         If AsyncStatistics_Chk.Checked Then
             ' These return values are not checked, so the counter reads below always run in
             ' this mode; the Else branch stops at the first error instead.
-            HNAdapter.Get_AsyncStatistics(0)
-            HNAdapter.Get_AsyncStatistics(1)
-            HNAdapter.Get_AsyncStatistics(2)
-            HNAdapter.Get_AsyncStatistics(3)
-            HNAdapter.Get_AsyncStatistics(4)
-            HNAdapter.Get_AsyncStatistics(5)
-            HNAdapter.Get_AsyncStatistics(6)
-            HNAdapter.Get_AsyncStatistics(7)
-            HNAdapter.Get_AsyncStatistics(8)
+            HNAdapter.Get_AsyncStatistics(HNStatisticsType.stNdisTranWithoutErr)
+            HNAdapter.Get_AsyncStatistics(HNStatisticsType.stNdisRecvWithoutErr)
+            HNAdapter.Get_AsyncStatistics(HNStatisticsType.stNdisTranWithErr)
+            HNAdapter.Get_AsyncStatistics(HNStatisticsType.stNdisRecvWithErr)
+            HNAdapter.Get_AsyncStatistics(HNStatisticsType.stNdisMissed)
+            HNAdapter.Get_AsyncStatistics(HNStatisticsType.stBpfReceive)
+            HNAdapter.Get_AsyncStatistics(HNStatisticsType.stBpfAccept)
+            HNAdapter.Get_AsyncStatistics(HNStatisticsType.stBpfReject)
+            HNAdapter.Get_AsyncStatistics(HNStatisticsType.stBpfProcess)
         Else
             uiResult = HNAdapter.UpdateAdapterStatistics()
             If uiResult Then
