@@ -247,7 +247,7 @@ Module HNPsSdkUtil
         ''' </summary>
         Public Declare Function htons Lib "ws2_32.dll" (ByVal hostshort As System.Int16) As Int16
 
-        Public Declare Function htonl Lib "ws2_32.dll" (ByVal hostshort As System.Int32) As Int32
+        Public Declare Function htonl Lib "ws2_32.dll" (ByVal hostlong As System.Int32) As Int32
 
         ''' <summary>
         ''' Returns the address in network byte order. An invalid string gives -1, which is also

@@ -52,7 +52,7 @@ Public Class MainForm
         hArpEvent = KernelWarp.CreateEventA(IntPtr.Zero, True, False, 0)
 
         PSAdapter.UserFilterActive = -1
-        PSAdapter.MacFilter = 2
+        PSAdapter.MacFilter = HNMacFilter.mfOwnerRecv
         ' This buffer lives as long as the form because the receive handler writes the ARP result
         ' into it. It is freed in MainForm_Closed.
         pDstMacAddr = Marshal.AllocCoTaskMem(Marshal.SizeOf(DstMacAddr))
@@ -124,7 +124,6 @@ Public Class MainForm
         Dim FilterIp As Integer, FilterId As Short, DesIp As Integer, SrcIp As Integer
         Dim ICMPPacket As Structs.ICMP_PACKET
         Dim pIcmpPacket As IntPtr
-        Dim temp As Byte
         Dim j As Integer
 
         pSrcMacAddr = Marshal.AllocCoTaskMem(Marshal.SizeOf(SrcMac))
@@ -138,8 +137,8 @@ Public Class MainForm
         ArpPacket.Eth.EthDHost = DstBroadcast
         ArpPacket.Eth.EthSHost = SrcMac.Addr
         ArpPacket.Eth.EthType = WinSockWarp.htons(EthernetET_e.ET_ETHERNET_ARP)
-        ArpPacket.Arp.Hw_Type = WinSockWarp.htons(&H1S)
-        ArpPacket.Arp.Prot_Type = WinSockWarp.htons(&H800S)
+        ArpPacket.Arp.Hw_Type = WinSockWarp.htons(HW_TYPE_ETH10)
+        ArpPacket.Arp.Prot_Type = WinSockWarp.htons(ETHERTYPE_IP)
         ArpPacket.Arp.Hw_Addr_Size = 6
         ArpPacket.Arp.Prot_Addr_Size = 4
         ArpPacket.Arp.Operation = WinSockWarp.htons(AThArpOp_e.ARPOP_REQUEST)
@@ -187,13 +186,13 @@ Public Class MainForm
             Return
         End If
 
-        ' A nonzero result means no matching reply within 2000 ms. The filter is removed either
-        ' way.
+        ' Any result but WAIT_OBJECT_0 means no matching reply within 2000 ms. The filter is
+        ' removed either way.
         nRtn = KernelWarp.WaitForSingleObject(hArpEvent, 2000)
         PSAdapter.UserFilter = 0
         Marshal.FreeCoTaskMem(pArpPacket)
 
-        If nRtn <> 0 Then
+        If nRtn <> WAIT_OBJECT_0 Then
             MsgBox("No Arp reply")
             Marshal.FreeCoTaskMem(pSrcMacAddr)
             Return
@@ -215,7 +214,7 @@ Public Class MainForm
         PSUserFilterIcmp.AddCmd(USER_FILTER_LD_W_ABS, 26)
         PSUserFilterIcmp.AddJmp(USER_FILTER_CMP_JEQ, WinSockWarp.htonl(FilterIp), 0, 5)
         PSUserFilterIcmp.AddCmd(USER_FILTER_LD_B_ABS, 34)
-        PSUserFilterIcmp.AddJmp(USER_FILTER_CMP_JEQ, 0, 0, 3)
+        PSUserFilterIcmp.AddJmp(USER_FILTER_CMP_JEQ, ICMP_ECHOREPLY, 0, 3)
         PSUserFilterIcmp.AddCmd(USER_FILTER_LD_H_ABS, 38)
         ' And &HFFFF keeps VB from sign-extending the swapped Short, as BPF's halfword load is
         ' zero-extended.
@@ -250,14 +249,13 @@ Public Class MainForm
         Receive = 0
         PacketCount = SendCount_NUpDown.Value
         StrIpDst = Marshal.PtrToStringAnsi(WinSockWarp.inet_ntoa(FilterIp))
-        temp = 8
 
         For j = 0 To PacketCount - 1
             ' Each request clears the ICMP header and timestamp (offsets 34 to 45), then writes
             ' type 8 (echo request), identifier and send tick. The checksum at 36 must come last,
             ' over a zeroed checksum field.
             KernelWarp.RtlFillMemory(pIcmpPacket.ToInt32 + 34, 12, 0)
-            Marshal.WriteByte(pIcmpPacket, 34, temp)
+            Marshal.WriteByte(pIcmpPacket, 34, ICMP_ECHO)
             Marshal.WriteInt16(pIcmpPacket, 38, FilterId)
             Marshal.WriteInt32(pIcmpPacket, 42, KernelWarp.GetTickCount)
             Marshal.WriteInt16(pIcmpPacket, 36, PSPacket.InetCheckSum(pIcmpPacket.ToInt32 + 34, IcmpBufferSize))
@@ -291,14 +289,14 @@ Public Class MainForm
             KernelWarp.SetEvent(hArpEvent)
         Else
             ' A reply echoes the timestamp at 42, so round-trip ms = now minus echoed tick. Byte
-            ' 22 is the IP TTL. Both go to WndProc as message 291 instead of updating controls
+            ' 22 is the IP TTL. Both go to WndProc as WM_PKT_RECV instead of updating controls
             ' here.
-            User32Warp.PostMessage(Handle, 291, KernelWarp.GetTickCount - Marshal.ReadInt32(pPacket, 42), Marshal.ReadByte(pPacket, 22))
+            User32Warp.PostMessage(Handle, WM_PKT_RECV, KernelWarp.GetTickCount - Marshal.ReadInt32(pPacket, 42), Marshal.ReadByte(pPacket, 22))
         End If
     End Sub
 
     Protected Overrides Sub WndProc(ByRef m As System.Windows.Forms.Message)
-        If (m.Msg = 291) Then
+        If (m.Msg = WM_PKT_RECV) Then
             Result = "Reply from " & StrIpDst & ": bytes = "
             Result = Result & IcmpBufferSize.ToString
             Result = Result & " time = " & m.WParam.ToString & " ms "
